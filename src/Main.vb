@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 
 Public Class Main
     Declare Unicode Function SetWindowTheme Lib "uxtheme" Alias "SetWindowTheme" _
-    (ByVal HandleToWindow As IntPtr, ByVal AppName As String, ByVal ListId As String) As Integer
+    (ByVal HandleToWindow As IntPtr, ByVal AppName As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal ListId As String) As Integer
     Declare Auto Function ExtractIconEx Lib "shell32" Alias "ExtractIconEx" (ByVal stExeFileName As String, _
    ByVal nIconIndex As Integer, ByRef phiconLarge As IntPtr, ByRef phiconSmall As IntPtr, ByVal nIcons As Integer) As Integer
     Declare Unicode Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Integer
