@@ -31,6 +31,10 @@ Public Class MainTests
         Return Registry.GetValue("HKEY_CLASSES_ROOT\CLSID\" & lvi.ToolTipText & subKey, name, Nothing)
     End Function
 
+    Private Sub Click(f As Main, button As String)
+        CType(f.Controls(button), Button).PerformClick()
+    End Sub
+
     <Fact>
     Public Sub StartShowsNamesChecksAndIconsFromTheRegistry()
         Dim f As Main = NewMain(6)
@@ -60,5 +64,43 @@ Public Class MainTests
         Items(f).Items(3).Selected = True
         click.Invoke(Items(f), {EventArgs.Empty})
         Assert.Equal(3, edited)
+    End Sub
+
+    <Fact>
+    Public Sub ApplyWritesNamesPinsAndAttributesAndListsThemAgain()
+        Dim f As Main = NewMain(0, 1, 2, 4, 5)
+        ' Unpinning item 3 meets no ShellFolder key; item 7 meets a key without the value.
+        Registry.ClassesRoot.CreateSubKey("CLSID\" & Items(f).Items(7).ToolTipText & "\ShellFolder")
+        f.Show()
+        Items(f).Items(5).Text = "Net"
+        Items(f).Items(6).Checked = True
+        Items(f).Items(1).Checked = False
+        Items(f).Items(4).Checked = False
+        Click(f, "clApplySettings")
+        Dim names = BuiltInNames.Take(5).Concat({"Net"}).Concat(BuiltInNames.Skip(6)).ToArray()
+        For Each lvi As ListViewItem In Items(f).Items
+            Assert.Equal(names(lvi.Index), RegGet(lvi, "", "LocalizedString"))
+            Assert.Equal(lvi.Checked, RegGet(lvi, "\ShellFolder", "PinToNameSpaceTree") IsNot Nothing)
+        Next
+        Assert.Equal({&HA0900100, &HB090010D, &HB084010C}, Items(f).Items.Cast(Of ListViewItem).Take(3).Select(Function(lvi) RegGet(lvi, "\ShellFolder", "Attributes")))
+        Dim again As New Main()
+        again.Show()
+        Assert.Equal(names, Texts(again))
+        Assert.Equal({0, 2, 5, 6}, Checks(again))
+    End Sub
+
+    <Fact>
+    Public Sub RestoreWritesTheWindowsDefaults()
+        Dim f As Main = NewMain(3, 6)
+        For Each lvi As ListViewItem In Items(f).Items
+            Registry.SetValue("HKEY_CLASSES_ROOT\CLSID\" & lvi.ToolTipText, "LocalizedString", "Custom")
+        Next
+        f.Show()
+        Click(f, "clRestoreSettings")
+        For Each lvi As ListViewItem In Items(f).Items
+            Assert.StartsWith("@", CStr(RegGet(lvi, "", "LocalizedString")))
+        Next
+        Assert.Equal(BuiltInNames, Texts(f))
+        Assert.Equal({0, 1, 2, 4, 5}, Checks(f))
     End Sub
 End Class
