@@ -62,14 +62,15 @@ Public Class Main
         Dim IconHandle As IntPtr
         Dim lvi As ListViewItem
         For Each lvi In lvNavigationPaneItems.Items
-            ' DefaultIcon must look like "path,index"; for example, "C:\x.dll,3" gives path
-            ' "C:\x.dll" and index 3.
-            Dim FullIconPath() As String = Split(RegGet(lvi.ToolTipText & "\DefaultIcon", ""), ",")
-            ExtractIconEx(FullIconPath(0), CInt(FullIconPath(1)), IntPtr.Zero, IconHandle, 1)
+            ' DefaultIcon looks like "path,index"; for example, "C:\x.dll,3" gives path
+            ' "C:\x.dll" and index 3. A bare path, or no value, takes index 0.
+            Dim FullIconPath() As String = Split(RegGet(lvi.ToolTipText & "\DefaultIcon", "") & ",0", ",")
             ' Image slot i belongs to item i, and the bitmap is copied before the icon handle is
-            ' destroyed.
-            IL.Images.Item(lvi.Index) = Icon.FromHandle(IconHandle).ToBitmap()
-            DestroyIcon(IconHandle)
+            ' destroyed. An icon that cannot be extracted leaves the slot's image as it is.
+            If ExtractIconEx(FullIconPath(0), CInt(FullIconPath(1)), IntPtr.Zero, IconHandle, 1) > 0 Then
+                IL.Images.Item(lvi.Index) = Icon.FromHandle(IconHandle).ToBitmap()
+                DestroyIcon(IconHandle)
+            End If
         Next
         ' The SysWOW64 folder is used as the sign of 64-bit Windows. The matching tool build
         ' overwrites any copy in the Windows folder, so this needs write access there.

@@ -41,10 +41,22 @@ Public Class MainTests
         Registry.SetValue("HKEY_CLASSES_ROOT\CLSID\" & Items(f).Items(4).ToolTipText, "LocalizedString", "@%SystemRoot%\system32\shell32.dll,-9216")
         Registry.SetValue("HKEY_CLASSES_ROOT\CLSID\" & Items(f).Items(7).ToolTipText, "LocalizedString", "Bin")
         IO.File.Delete(Environ("windir") & "/SetACL.exe")
-        f.Show()
+        ' A DefaultIcon without ",index" gives icon 0; a missing one leaves item 7's image as it is.
+        Dim icon3 = Registry.ClassesRoot.OpenSubKey("CLSID\" & Items(f).Items(3).ToolTipText & "\DefaultIcon", True)
+        Dim icon7 = Registry.ClassesRoot.OpenSubKey("CLSID\" & Items(f).Items(7).ToolTipText & "\DefaultIcon", True)
+        Dim value3 As String = CStr(icon3.GetValue("", "", RegistryValueOptions.DoNotExpandEnvironmentNames))
+        Dim value7 As String = CStr(icon7.GetValue("", "", RegistryValueOptions.DoNotExpandEnvironmentNames))
+        icon3.SetValue("", value3.Split(","c)(0), RegistryValueKind.ExpandString)
+        icon7.DeleteValue("")
+        Try
+            f.Show()
+        Finally
+            icon3.SetValue("", value3, RegistryValueKind.ExpandString)
+            icon7.SetValue("", value7, RegistryValueKind.ExpandString)
+        End Try
         Assert.Equal(BuiltInNames.Take(7).Concat({"Bin"}), Texts(f))
         Assert.Equal({6}, Checks(f))
-        For Each lvi As ListViewItem In Items(f).Items
+        For Each lvi As ListViewItem In Items(f).Items.Cast(Of ListViewItem).Take(7)
             Dim iconFile As String = CStr(RegGet(lvi, "\DefaultIcon", "")).Split(","c)(0).Replace("\", "/")
             Dim expected As Color = New Icon(iconFile).ToBitmap().GetPixel(8, 8)
             Assert.Equal(expected.ToArgb(), CType(Items(f).SmallImageList.Images(lvi.Index), Bitmap).GetPixel(8, 8).ToArgb())
