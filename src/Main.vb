@@ -7,7 +7,7 @@ Public Class Main
     Declare Unicode Function SetWindowTheme Lib "uxtheme" Alias "SetWindowTheme" _
     (ByVal HandleToWindow As IntPtr, ByVal AppName As String, <MarshalAs(UnmanagedType.LPWStr)> ByVal ListId As String) As Integer
     Declare Auto Function ExtractIconEx Lib "shell32" Alias "ExtractIconEx" (ByVal stExeFileName As String, _
-   ByVal nIconIndex As Integer, ByRef phiconLarge As IntPtr, ByRef phiconSmall As IntPtr, ByVal nIcons As Integer) As Integer
+   ByVal nIconIndex As Integer, ByVal phiconLarge As IntPtr, ByRef phiconSmall As IntPtr, ByVal nIcons As Integer) As Integer
     Declare Unicode Function DestroyIcon Lib "user32" (ByVal hIcon As IntPtr) As Integer
     Public Sub RegSet(ByVal Key As String, ByVal ValueName As String, ByVal Value As Object, ByVal ValueKind As RegistryValueKind)
         ' Callers pass only the CLSID, so the key is prefixed here, and the ownership tool and
