@@ -38,16 +38,16 @@ Public Class Main
             If Not LocalizedString.StartsWith("@") Then
                 lvNavigationPaneItems.Items(lvi.Index).Text = LocalizedString
             Else
-                ' This resets all eight names, not just the current one. It relies on the items
-                ' staying in the designer's order, indexes 0 to 7.
-                lvNavigationPaneItems.Items(0).Text = "收藏夹"
-                lvNavigationPaneItems.Items(1).Text = "库"
-                lvNavigationPaneItems.Items(2).Text = "家庭组"
-                lvNavigationPaneItems.Items(3).Text = "用户文件夹"
-                lvNavigationPaneItems.Items(4).Text = "计算机"
-                lvNavigationPaneItems.Items(5).Text = "网络"
-                lvNavigationPaneItems.Items(6).Text = "控制面板"
-                lvNavigationPaneItems.Items(7).Text = "回收站"
+                ' The current item gets its built-in name back. It relies on the items staying in
+                ' the designer's order, indexes 0 to 7.
+                If lvi.Index = 0 Then lvNavigationPaneItems.Items(0).Text = "收藏夹"
+                If lvi.Index = 1 Then lvNavigationPaneItems.Items(1).Text = "库"
+                If lvi.Index = 2 Then lvNavigationPaneItems.Items(2).Text = "家庭组"
+                If lvi.Index = 3 Then lvNavigationPaneItems.Items(3).Text = "用户文件夹"
+                If lvi.Index = 4 Then lvNavigationPaneItems.Items(4).Text = "计算机"
+                If lvi.Index = 5 Then lvNavigationPaneItems.Items(5).Text = "网络"
+                If lvi.Index = 6 Then lvNavigationPaneItems.Items(6).Text = "控制面板"
+                If lvi.Index = 7 Then lvNavigationPaneItems.Items(7).Text = "回收站"
             End If
             ' Only whether the value exists matters. The sentinel default tells a missing value
             ' apart from the empty string that RegSet writes.
