@@ -108,9 +108,9 @@ Public Class Main
                 End If
             End If
         Next
-        ' Waits until every shell process is killed and a new one has been started, so the changed
-        ' keys are read again.
-        Shell("CMD /C TASKKILL /F /IM EXPLORER.EXE & START EXPLORER.EXE", vbHide, True)
+        ' Waits until every shell process is killed, then starts a new one, so the changed keys
+        ' are read again.
+        Shell("CMD /C TASKKILL /F /IM EXPLORER.EXE", vbHide, True)
         Shell(Environ("windir") & "\explorer.exe")
         ' The list is re-read from the registry, so it shows what was actually stored.
         RefreshPreview()
@@ -140,7 +140,7 @@ Public Class Main
                 RegDel(lvi.ToolTipText & "\ShellFolder", "PinToNameSpaceTree")
             End If
         Next
-        Shell("CMD /C TASKKILL /F /IM EXPLORER.EXE & START EXPLORER.EXE", vbHide, True)
+        Shell("CMD /C TASKKILL /F /IM EXPLORER.EXE", vbHide, True)
         Shell(Environ("windir") & "\explorer.exe")
         RefreshPreview()
     End Sub
