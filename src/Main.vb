@@ -34,9 +34,9 @@ Public Class Main
         For Each lvi In lvNavigationPaneItems.Items
             ' The default "@" makes a missing value take the same path as a resource reference.
             ' Only a plain string counts as a custom name.
-            LocalizedString = RegGet(lvNavigationPaneItems.Items(lvi.Index).ToolTipText, "LocalizedString", "@")
+            LocalizedString = RegGet(lvi.ToolTipText, "LocalizedString", "@")
             If Not LocalizedString.StartsWith("@") Then
-                lvNavigationPaneItems.Items(lvi.Index).Text = LocalizedString
+                lvi.Text = LocalizedString
             Else
                 ' The current item gets its built-in name back. It relies on the items staying in
                 ' the designer's order, indexes 0 to 7.
@@ -85,7 +85,7 @@ Public Class Main
     Private Sub clApplySettings_Click(sender As System.Object, e As System.EventArgs) Handles clApplySettings.Click
         Dim lvi As ListViewItem
         For Each lvi In lvNavigationPaneItems.Items
-            RegSet(lvNavigationPaneItems.Items(lvi.Index).ToolTipText, "LocalizedString", lvi.Text, RegistryValueKind.ExpandString)
+            RegSet(lvi.ToolTipText, "LocalizedString", lvi.Text, RegistryValueKind.ExpandString)
             If lvi.Checked = True Then
                 RegSet(lvi.ToolTipText & "\ShellFolder", "PinToNameSpaceTree", "", RegistryValueKind.String)
                 ' Attributes are written only for the first three items; the others only toggle
